@@ -76,9 +76,9 @@ Public Class FrmMain
             Dim distTable As DataTable = DistMaker(ds)
 
             With cboxMenufacture
-                .DataSource = distTable
                 .DisplayMember = "Maker"
                 .ValueMember = "Maker"
+                .DataSource = distTable
             End With
 
         Catch ex As Exception
