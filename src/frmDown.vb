@@ -146,6 +146,7 @@ Public Class frmDown
                 MessageBox.Show("드라이버파일을 찾을수 없습니다.")
                 Me.Close()
             End If
+            savefilename = fp
             Try
 
                 Using archive As ZipArchive = ZipFile.OpenRead(fp)
