@@ -5,8 +5,6 @@ Imports Xunit
 ' The catalogue and the driver zips from the driver server stand-in (stubs/drvserver.py, started by tests/run).
 Public Class DriverTests
 
-    Const Server As String = "http://drivers.example:88/drv2019/"
-
     Private Shared Function PickModel(svr As String, maker As String, model As String) As FrmMain
         Dim f = MainFormTests.ShowMain(svr)
         f.cboxMenufacture.SelectedValue = maker
@@ -17,9 +15,9 @@ Public Class DriverTests
     <Fact>
     Public Sub CatalogueComesFromTheServer()
         Globals.isLocal = False
-        Using f = MainFormTests.ShowMain(Server)
+        Using f = MainFormTests.ShowMain(MainFormTests.Server)
             Assert.False(Globals.isLocal)
-            Assert.Equal(Server, Globals.appFilePath)
+            Assert.Equal(MainFormTests.Server, Globals.appFilePath)
             Assert.Equal(3, f.cboxMenufacture.Items.Count)
         End Using
     End Sub
@@ -29,7 +27,7 @@ Public Class DriverTests
         Dim inf = Path.Combine(Globals.TempPath, "sc480.inf")
         File.Delete(inf)
         Globals.isExtractOk = False
-        Using f = PickModel(Server, "Samsung", "Samsung C480 Series"), d As New frmDown
+        Using f = PickModel(MainFormTests.Server, "Samsung", "Samsung C480 Series"), d As New frmDown
             d.ShowDialog()
         End Using
         Assert.True(Globals.isExtractOk)
@@ -40,7 +38,7 @@ Public Class DriverTests
     Public Sub FormalInstallStartsTheSetupFromTheTempFolder()
         Dim log = Path.Combine(Globals.TempPath, "setup.log")
         File.Delete(log)
-        Using f = PickModel(Server, "Sindoh", "Sindoh M611")
+        Using f = PickModel(MainFormTests.Server, "Sindoh", "Sindoh M611")
             f.btnInstall.PerformClick()
         End Using
         Dim waited = Stopwatch.StartNew()

@@ -4,6 +4,8 @@ Imports Xunit
 ' The main window's jobs, through FrmMain as the program shows it. Globals is shared: run one at a time.
 Public Class MainFormTests
 
+    Friend Const Server As String = "http://drivers.example:88/drv2019/"
+
     ' A driver server that has nothing: the catalogue then comes from beside the program.
     Friend Shared ReadOnly NoServer As String = New Uri(Path.Combine(Path.GetTempPath(), "nosvr")).AbsoluteUri & "/"
 
@@ -20,7 +22,7 @@ Public Class MainFormTests
         Using f = ShowMain(NoServer)
             Dim makers = f.cboxMenufacture.Items.Cast(Of DataRowView).Select(Function(r) CStr(r("Maker"))).ToArray()
             Assert.Equal({"Samsung", "Sindoh", "HP"}, makers)
-            Assert.True(Globals.isLocal)
+            Assert.Equal(Application.StartupPath, Globals.appFilePath)
             Assert.Matches("^\d+\.\d+\.\d+\.$", f.tboxIp.Text)
             Assert.True(f.checkboxDefaultPrinter.Checked)
             Assert.Equal("Samsung M2020 Series", f.cboxModel.Text)

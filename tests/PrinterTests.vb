@@ -4,8 +4,6 @@ Imports Xunit
 ' Port, simple install and print queue through PrinterTools, on the WMI and setupapi.dll stand-ins.
 Public Class PrinterTests
 
-    Const Server As String = "http://drivers.example:88/drv2019/"
-
     Private Shared Function Printer(name As String) As Object
         Return Wmi.GetObject("winmgmts:").ExecQuery("Select * from Win32_Printer Where Name = '" & name & "'")(0)
     End Function
@@ -17,7 +15,7 @@ Public Class PrinterTests
 
     <Fact>
     Public Sub SimpleInstallAddsThePrinterOnItsPort()
-        Using f = MainFormTests.ShowMain(Server)
+        Using f = MainFormTests.ShowMain(MainFormTests.Server)
             f.cboxMenufacture.SelectedValue = "Samsung"
             f.cboxModel.SelectedItem = "Samsung M2020 Series"
             f.tboxPrinterName.Text = "Office M2020"
