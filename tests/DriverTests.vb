@@ -5,7 +5,7 @@ Imports Xunit
 ' The catalogue and the driver zips from the driver server stand-in (stubs/drvserver.py, started by tests/run).
 Public Class DriverTests
 
-    Private Shared Function PickModel(svr As String, maker As String, model As String) As FrmMain
+    Friend Shared Function PickModel(svr As String, maker As String, model As String) As FrmMain
         Dim f = MainFormTests.ShowMain(svr)
         f.cboxMenufacture.SelectedValue = maker
         f.cboxModel.SelectedItem = model

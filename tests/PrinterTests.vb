@@ -4,10 +4,6 @@ Imports Xunit
 ' Port, simple install and print queue through PrinterTools, on the WMI and setupapi.dll stand-ins.
 Public Class PrinterTests
 
-    Private Shared Function Printer(name As String) As Object
-        Return Wmi.GetObject("winmgmts:").ExecQuery("Select * from Win32_Printer Where Name = '" & name & "'")(0)
-    End Function
-
     <Fact>
     Public Sub CreatePortMakesTheTcpIpPort()
         Assert.Equal({"true", "IP_10.20.30.40"}, PrinterTools.CreateIpPort("10.20.30.40"))
@@ -15,9 +11,7 @@ Public Class PrinterTests
 
     <Fact>
     Public Sub SimpleInstallAddsThePrinterOnItsPort()
-        Using f = MainFormTests.ShowMain(MainFormTests.Server)
-            f.cboxMenufacture.SelectedValue = "Samsung"
-            f.cboxModel.SelectedItem = "Samsung M2020 Series"
+        Using f = DriverTests.PickModel(MainFormTests.Server, "Samsung", "Samsung M2020 Series")
             f.tboxPrinterName.Text = "Office M2020"
             f.checkboxIsbidi.Checked = True
             Globals.isBidi = f.checkboxIsbidi.Checked
@@ -37,7 +31,7 @@ Public Class PrinterTests
         PrinterTools.ListPrnt()
         System.Console.SetOut(console)
         Assert.Contains("Office M2020:IP_10.20.30.41:True", listed.ToString())
-        Assert.True(Printer("Office M2020").Default)
+        Assert.True(Wmi.GetObject("winmgmts:").ExecQuery("Select * from Win32_Printer Where Name = 'Office M2020'")(0).Default)
     End Sub
 
     <Fact>
