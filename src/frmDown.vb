@@ -53,8 +53,8 @@ Public Class frmDown
                     If String.IsNullOrEmpty(entry.Name) Then
                         Directory.CreateDirectory(Path.GetDirectoryName(targetPath))
                     Else
-
-                        Using fs As FileStream = File.Open(targetPath, FileMode.OpenOrCreate)
+                        Directory.CreateDirectory(Path.GetDirectoryName(targetPath))
+                        Using fs As FileStream = File.Open(targetPath, FileMode.Create)
                             Do
 
                                 s = zippedStream.Read(b, 0, b.Length - 1)
@@ -106,7 +106,7 @@ Public Class frmDown
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         'unzip 완료후 
-        isExtractOk = True
+        isExtractOk = e.Error Is Nothing
         Thread.Sleep(1000)
         Me.Close()
 
@@ -114,6 +114,7 @@ Public Class frmDown
 
 
     Private Sub frmDown_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        isExtractOk = False
         btn_down.Visible = False
         btnEnd.Visible = False
         lblExtractProgress.Visible = False
@@ -145,6 +146,7 @@ Public Class frmDown
             If (Not isFileExist(fp)) Then
                 MessageBox.Show("드라이버파일을 찾을수 없습니다.")
                 Me.Close()
+                Return
             End If
             savefilename = fp
             Try
@@ -160,7 +162,7 @@ Public Class frmDown
                 probar.Value = 0
                 BackgroundWorker1.RunWorkerAsync()
             Catch ex As Exception
-
+                Me.Close()
             End Try
         End If
 
@@ -177,7 +179,10 @@ Public Class frmDown
 
     Private Sub OnDownloadComplete(sender As Object, e As AsyncCompletedEventArgs)
         'After Completion of download we are unzipping the files here
-
+        If e.Error IsNot Nothing OrElse e.Cancelled Then
+            Me.Close()
+            Return
+        End If
 
         Using archive As ZipArchive = ZipFile.OpenRead(savefilename)
             For Each entry As ZipArchiveEntry In archive.Entries

@@ -25,13 +25,14 @@ Public Class DriverTests
     <Fact>
     Public Sub DownloadUnzipsTheDriverIntoTheTempFolder()
         Dim inf = Path.Combine(Globals.TempPath, "sc480.inf")
-        File.Delete(inf)
+        File.WriteAllText(inf, New String("~"c, 100000)) ' a longer file from an earlier unzip
         Globals.isExtractOk = False
         Using f = PickModel(MainFormTests.Server, "Samsung", "Samsung C480 Series"), d As New frmDown
             d.ShowDialog()
         End Using
         Assert.True(Globals.isExtractOk)
         Assert.Contains("""Samsung C480 Series""", File.ReadAllText(inf))
+        Assert.DoesNotContain("~", File.ReadAllText(inf))
     End Sub
 
     <Fact>
@@ -56,9 +57,11 @@ Public Class DriverTests
         File.Delete(zip)
         Using z = ZipFile.Open(zip, ZipArchiveMode.Create)
             z.CreateEntry("evil_ok.inf")
+            z.CreateEntry("x64/evil_ok.inf")
             z.CreateEntry("../evil_out.inf")
         End Using
         File.Delete(Path.Combine(Globals.TempPath, "evil_ok.inf"))
+        If Directory.Exists(Path.Combine(Globals.TempPath, "x64")) Then Directory.Delete(Path.Combine(Globals.TempPath, "x64"), True)
         Using f = MainFormTests.ShowMain(MainFormTests.NoServer)
             Globals.DriverPath = "drivers\evil.zip"
             Using d As New frmDown
@@ -66,7 +69,35 @@ Public Class DriverTests
             End Using
         End Using
         Assert.True(File.Exists(Path.Combine(Globals.TempPath, "evil_ok.inf")))
+        Assert.True(File.Exists(Path.Combine(Globals.TempPath, "x64", "evil_ok.inf")))
         Assert.False(File.Exists(Path.Combine(Globals.TempPath, "..", "evil_out.inf")))
+    End Sub
+
+    <Fact>
+    Public Sub ADamagedUnreadableOrUndownloadableZipFailsTheUnzip()
+        Dim damaged = Path.Combine(Application.StartupPath, "damaged.zip")
+        File.Delete(damaged)
+        Using z = ZipFile.Open(damaged, ZipArchiveMode.Create), w As New StreamWriter(z.CreateEntry("damaged.inf").Open())
+            w.Write(String.Join(vbLf, Enumerable.Range(0, 2000)))
+        End Using
+        Dim bytes = File.ReadAllBytes(damaged)
+        For i = 40 To 200 : bytes(i) = &HFF : Next
+        File.WriteAllBytes(damaged, bytes)
+        File.WriteAllText(Path.Combine(Application.StartupPath, "notazip.zip"), "not a zip")
+        ' The server keeps this driver in a folder that the program's folder lacks: saving the download fails.
+        Dim svr = Path.Combine(Path.GetTempPath(), "subsvr")
+        Directory.CreateDirectory(Path.Combine(svr, "drivers"))
+        File.WriteAllText(Path.Combine(svr, "drivers", "sub.zip"), "zip")
+        Dim svrUri = New Uri(svr).AbsoluteUri & "/"
+        For Each c In {({MainFormTests.NoServer, "damaged.zip"}), ({MainFormTests.NoServer, "notazip.zip"}), ({svrUri, "drivers/sub.zip"})}
+            Globals.SvrAddress = c(0)
+            Globals.DriverPath = c(1)
+            Globals.isExtractOk = True ' an earlier install went well
+            Using d As New frmDown
+                d.ShowDialog()
+            End Using
+            Assert.False(Globals.isExtractOk, c(1))
+        Next
     End Sub
 
 End Class
