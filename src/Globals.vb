@@ -74,12 +74,10 @@ Module Globals
 
         Dim ipe As System.Net.IPHostEntry = System.Net.Dns.GetHostEntry(System.Net.Dns.GetHostName)
         Dim addrlist() As System.Net.IPAddress = ipe.AddressList
-        Return addrlist.FirstOrDefault(
+        Return If(addrlist.FirstOrDefault(
             Function(i)
-                Return Not i.IsIPv6LinkLocal _
-                      AndAlso Not i.IsIPv6Multicast _
-                      AndAlso Not i.IsIPv6SiteLocal
-            End Function).ToString()
+                Return i.AddressFamily = Sockets.AddressFamily.InterNetwork
+            End Function)?.ToString(), "")
 
 
     End Function
