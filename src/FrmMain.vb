@@ -17,6 +17,7 @@ Public Class FrmMain
 
         Dim frmDownDlg As New ixnovan.frmDown
         frmDownDlg.ShowDialog()
+        frmDownDlg.Dispose()
         If isExtractOk = False Then
             MessageBox.Show("다운로드&압축해제 실패")
             Return
@@ -24,6 +25,7 @@ Public Class FrmMain
 
         Dim frmInstDrvDlg As New ixnovan.frmInstDrv
         frmInstDrvDlg.ShowDialog()
+        frmInstDrvDlg.Dispose()
         If isInstdrvOk = False Then
             MessageBox.Show("드라이버 인스톨 실패")
             Return
@@ -31,6 +33,7 @@ Public Class FrmMain
 
         Dim frmInsPrnDlg As New ixnovan.frmInstPrn
         frmInsPrnDlg.ShowDialog()
+        frmInsPrnDlg.Dispose()
         If isInstPrnOk = False Then
             MessageBox.Show("프린터설치 실패")
             Return
@@ -84,6 +87,7 @@ Public Class FrmMain
         Catch ex As Exception
             MessageBox.Show("프린터 목록을 열 수 없어 종료합니다.")
             Application.Exit()
+            Return
         End Try
 
         'ip주소 가져오기
@@ -128,6 +132,7 @@ Public Class FrmMain
 
         Dim frmDownDlg As New ixnovan.frmDown
         frmDownDlg.ShowDialog()
+        frmDownDlg.Dispose()
         If isExtractOk = False Then
             MessageBox.Show("다운로드&압축해제 실패")
             Return
@@ -181,6 +186,9 @@ Public Class FrmMain
         dt = ds.Tables("Printer")
 
         dbdrives = dt.Select(querystr)
+        DriverPath = ""
+        InfName = ""
+        SetupName = ""
         For Each row As DataRow In dbdrives
             MakerName = CStr(row(0))
             ModelName = CStr(row(1))
@@ -197,6 +205,7 @@ Public Class FrmMain
         Dim frmDelQeQueDlg As New frmDelQueue
 
         frmDelQeQueDlg.ShowDialog()
+        frmDelQeQueDlg.Dispose()
 
         If isDelQeueuOk = True Then
             MessageBox.Show("프린터 대기문서를 삭제하였습니다.")
@@ -276,7 +285,7 @@ Public Class FrmMain
         'CMD(관리자 권한)
         My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\Directory\Background\shell\ALRODOR2\shell\09_CMD", "", "CMD(관리자 권한)")
         My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\Directory\Background\shell\ALRODOR2\shell\09_CMD", "icon", "cmd.exe")
-        My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\Directory\Background\shell\ALRODOR2\shell\09_CMD\command", "", "cmd.exe /s /k pushd '%V'")
+        My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\Directory\Background\shell\ALRODOR2\shell\09_CMD\command", "", "cmd.exe /s /k pushd ""%V""")
 
         '레지
         My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\Directory\Background\shell\ALRODOR2\shell\10_Regedit", "", "레지스트리")

@@ -38,6 +38,7 @@ Public Class frmInstDrv
     ''' </summary>
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         probarInstDrv.MarqueeAnimationSpeed = 0
+        If e.Error IsNot Nothing Then Globals.isInstdrvOk = False
         Me.Close()
     End Sub
 End Class
