@@ -105,8 +105,7 @@ Public Class FrmMain
 
         MakerName = cboxMenufacture.Text
         Try
-            Dim dt As New DataTable
-            dt = ds.Tables("Printer")
+            Dim dt As DataTable = ds.Tables("Printer")
             stqueryCondition = " Maker ='" + Replace(MakerName, "'", "''") + "'" + "and Ver ='" + Replace(OsVer, "'", "''") + "'" + ""
             drows = dt.Select(stqueryCondition)
 
@@ -182,8 +181,7 @@ Public Class FrmMain
         Dim dbdrives() As DataRow
 
         Dim querystr As String = " Maker = '" + Replace(MakerName, "'", "''") + "' and Model = '" + Replace(ModelName, "'", "''") + "' and Ver = '" + Replace(OsVer, "'", "''") + "'" + ""
-        Dim dt As New DataTable
-        dt = ds.Tables("Printer")
+        Dim dt As DataTable = ds.Tables("Printer")
 
         dbdrives = dt.Select(querystr)
         DriverPath = ""

@@ -40,8 +40,7 @@ Module Globals
         Dim rows As DataRow()
         Try
 
-            Dim table As New DataTable
-            table = ds.Tables("Printer")
+            Dim table As DataTable = ds.Tables("Printer")
             rows = table.Select("Maker = '" + Replace(mM, "'", "''") + "'")
             Return rows
 
@@ -58,8 +57,7 @@ Module Globals
         Dim str As String = " Maker = '" + Replace(maker, "'", "''") + "' and " + "Model = '" + Replace(modelname, "'", "''") + "' and " + "Ver = '" + Replace(OsVer, "'", "''") + "'"
         Dim rows As DataRow()
         Try
-            Dim table As New DataTable
-            table = ds.Tables("Printer")
+            Dim table As DataTable = ds.Tables("Printer")
             rows = table.Select(str)
             Return rows
         Catch ex As Exception

@@ -94,7 +94,7 @@ Public Class PrinterTools
 
         Else
 
-            Dim num As Integer = Marshal.GetLastWin32Error().ToString()
+            Dim num As Integer = Marshal.GetLastWin32Error()
             Dim msg As String = New System.ComponentModel.Win32Exception(num).Message
             Return New String() {"false", msg}
 

@@ -11,7 +11,7 @@ Public Class frmDown
     Dim BGWItem As String
     Dim FilesToUnzipSize As Integer = 0
 
-    Dim downloadurl As String = Path.Combine(SvrAddress + DriverPath)
+    Dim downloadurl As String = SvrAddress + DriverPath
     Dim savefilename As String = Path.Combine(Application.StartupPath, DriverPath)
 
     Dim FolderToUnzipFilesTo As String = TempPath
@@ -22,11 +22,6 @@ Public Class frmDown
 
 
     End Sub
-
-    Private Function InlineAssignHelper(Of T)(ByRef target As T, value As T) As T
-        target = value
-        Return value
-    End Function
 
     Private Shared Function ResolveEntryPath(baseFolder As String, entryName As String) As String
         Dim root As String = Path.GetFullPath(If(String.IsNullOrEmpty(baseFolder), ".", baseFolder))
@@ -170,8 +165,8 @@ Public Class frmDown
 
 
     Private Sub DownloadProgressChange(sender As Object, e As DownloadProgressChangedEventArgs)
-        Dim receivedBytesSize As Long = Long.Parse(e.BytesReceived.ToString)
-        Dim totalBytesSize As Long = Long.Parse(e.TotalBytesToReceive.ToString)
+        Dim receivedBytesSize As Long = e.BytesReceived
+        Dim totalBytesSize As Long = e.TotalBytesToReceive
 
         probar.Value = e.ProgressPercentage
         lblProgress.Text = "다운로드: " + FormatFileSize(receivedBytesSize) + " / " + FormatFileSize(totalBytesSize)
