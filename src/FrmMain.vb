@@ -200,10 +200,10 @@ Public Class FrmMain
     End Sub
 
     Private Sub btnDelQeueu_Click(sender As Object, e As EventArgs) Handles btnDelQeueu.Click
-        Dim frmDelQeQueDlg As New frmDelQueue
+        Dim frmDelQueueDlg As New frmDelQueue
 
-        frmDelQeQueDlg.ShowDialog()
-        frmDelQeQueDlg.Dispose()
+        frmDelQueueDlg.ShowDialog()
+        frmDelQueueDlg.Dispose()
 
         If isDelQeueuOk = True Then
             MessageBox.Show("프린터 대기문서를 삭제하였습니다.")

@@ -36,12 +36,12 @@ Module Globals
     End Function
 
 
-    Public Function SelectModelByMaker(ByVal ds As DataSet, ByVal mM As String) As DataRow()
+    Public Function SelectModelByMaker(ByVal ds As DataSet, ByVal maker As String) As DataRow()
         Dim rows As DataRow()
         Try
 
             Dim table As DataTable = ds.Tables("Printer")
-            rows = table.Select("Maker = '" + Replace(mM, "'", "''") + "'")
+            rows = table.Select("Maker = '" + Replace(maker, "'", "''") + "'")
             Return rows
 
         Catch ex As Exception

@@ -33,7 +33,7 @@ Public Class PrinterTools
 
         Dim objWMIServ, objPrinters, objPrinter As Object
         Dim LocDevice As String = "."
-        Dim strName, strPort, strDefault As String
+        Dim strName, strPort, strBidi As String
 
         objWMIServ = GetObject("winmgmts:{impersonationLevel=impersonate}!\\" + LocDevice + "\root\cimv2")
         objPrinters = objWMIServ.ExecQuery("Select * From Win32_Printer")
@@ -42,9 +42,9 @@ Public Class PrinterTools
 
             strName = objPrinter.Name
             strPort = objPrinter.portname
-            strDefault = objPrinter.EnableBIDI.ToString
+            strBidi = objPrinter.EnableBIDI.ToString
 
-            Console.WriteLine(strName + ":" + strPort + ":" + strDefault)
+            Console.WriteLine(strName + ":" + strPort + ":" + strBidi)
 
         Next
 
